@@ -7,6 +7,7 @@ Imports Cylaza.Mediware.CAS.Domain
 
 Public Class PharmacyStore_PharmacyStoreStockVerification
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Protected WithEvents ScriptManager1 As Global.System.Web.UI.ScriptManager
     Protected WithEvents divLoadMessage As Global.System.Web.UI.UpdateProgress

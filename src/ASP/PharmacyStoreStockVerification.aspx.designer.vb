@@ -2276,7 +2276,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlUpdatePanel1() As UpdatePanel
-            Dim ctrl As New UpdatePanel()
+            Dim ctrl As New AttributedUpdatePanel()
             Me.UpdatePanel1 = ctrl
             ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control10))
             ctrl.ID = "UpdatePanel1"
