@@ -208,10 +208,11 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     Dim itemCode As String = CType(e.Item.FindControl("hidItem"), HtmlInputHidden).Value
                     Dim docNo As String = CType(e.Item.FindControl("hiddocno"), HtmlInputHidden).Value
                     Dim docType As String = CType(e.Item.FindControl("hiddoctype"), HtmlInputHidden).Value
+                    Dim slNo As String = CType(e.Item.FindControl("hiditcslno"), HtmlInputHidden).Value
                     Dim dtStockAdjustment As DataTable = New PharmacyStoreBLL().GetStockAdjustmentHistory(Session("StoreCounter"), sFromDate, sToDate, itemCode)
                     If IsNothing(dtStockAdjustment) = False Then
                         If dtStockAdjustment.Rows.Count > 0 Then
-                            Dim rows() = dtStockAdjustment.Select("[ITC_DOCNO]='" & docNo & "' AND [ITC_DOCTYPE]='" & docType & "' ")
+                            Dim rows() = dtStockAdjustment.Select("[ITC_DOCNO]='" & docNo & "' AND [ITC_DOCTYPE]='" & docType & "' AND [ITC_SLNO]='" & slNo & "'")
                             If rows.Count > 0 Then
                                 trItemRow.Style.Add("background-color", "rgba(92, 165, 47, 0.34)")
                             End If
@@ -224,7 +225,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     Dim dtVerified As DataTable = New PharmacyStoreBLL().GetStockVerifiedHistory(Session("StoreCounter"), sFromDate, sToDate, itemCode)
                     If IsNothing(dtVerified) = False Then
                         If dtVerified.Rows.Count > 0 Then
-                            Dim rows() = dtVerified.Select("[ITC_DOCNO]='" & docNo & "' AND [ITC_DOCTYPE]='" & docType & "' ")
+                            Dim rows() = dtVerified.Select("[ITC_DOCNO]='" & docNo & "' AND [ITC_DOCTYPE]='" & docType & "' AND [ITC_SLNO]='" & slNo & "'")
                             If rows.Count > 0 Then
                                 imgstatus.Visible = True
                             Else
@@ -238,6 +239,8 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     End If
 
                 ElseIf type = "N" Then
+                    ddlPurchaseType.SelectedValue = CType(e.Item.FindControl("hidpurtype"), HtmlInputHidden).Value
+                    ddlMRPType.SelectedValue = CType(e.Item.FindControl("hidmrptype"), HtmlInputHidden).Value
                     If fromtype = "DF" Then
                         tdBathNo.Style.Add("display", "none")
                         txtBathNo.Style.Remove("display")
@@ -251,6 +254,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                         txtOMrpRate.Style.Remove("display")
                         tdTax.Style.Add("display", "none")
                         ddlTax.Style.Remove("display")
+                        For Each shown In {txtBathNo.Style, txtExpDate.Style, txtPurRate.Style, txtMrpRate.Style, txtOMrpRate.Style, ddlTax.Style} : shown.Value = shown.Value : Next ' Mono's Style.Remove keeps the old style attribute until the style is written anew
                         Dim dtTax As DataTable = New PharmacyStoreBLL().GetTax("")
                         ddlTax.DataSource = dtTax
                         ddlTax.DataTextField = "txc_alias"
@@ -262,6 +266,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                         ddlPurchaseType.Enabled = True
                         ddlMRPType.Enabled = True
                         ddlSupplier.Enabled = True
+                        If dtSupplier.Select("[SU_CODE]='" & CType(e.Item.FindControl("hidsucode"), HtmlInputHidden).Value & "'").Count > 0 Then ddlSupplier.SelectedValue = CType(e.Item.FindControl("hidsucode"), HtmlInputHidden).Value
                     Else
                         Dim suCode As String = CType(e.Item.FindControl("hidsucode"), HtmlInputHidden).Value
                         If dtSupplier.Select("[SU_CODE]='" & suCode & "'").Count > 0 Then
@@ -504,6 +509,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
             dt.Columns.Add("ADJVAL")
             dt.Columns.Add("PHYQTY")
             dt.Columns.Add("SFROM")
+            dt.Columns.Add("ITC_DESC")
             isBatchRqd = New PharmacyStoreBLL().GetIsBatchRequired(hidItemCode.Value)
             With RptItemDetails
                 For i As Integer = 0 To RptItemDetails.Items.Count - 1
@@ -573,7 +579,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                         dr("Type") = CType(.Items(i).FindControl("hidType"), HtmlInputHidden).Value
                         dr("ADJTYPE") = CType(.Items(i).FindControl("hidAdjType"), HtmlInputHidden).Value.Trim
                         dr("ADJQTY") = CType(.Items(i).FindControl("txtAdjQty"), HtmlInputText).Value
-                        dr("TX_CODE") = CType(.Items(i).FindControl("hidtaxcode"), HtmlInputHidden).Value
+                        dr("TX_CODE") = CType(.Items(i).FindControl("cmbTax"), DropDownList).SelectedValue
                         dr("ITN_STRIP") = CType(.Items(i).FindControl("hidItnStrip"), HtmlInputHidden).Value
                         dr("ITN_PACK") = CType(.Items(i).FindControl("hidItnPack"), HtmlInputHidden).Value
                         dr("ADJVAL") = CType(.Items(i).FindControl("hidAdjVal"), HtmlInputHidden).Value
@@ -836,7 +842,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                         drFinal("Type") = CType(.Items(i).FindControl("hidType"), HtmlInputHidden).Value
                         drFinal("ADJTYPE") = CType(.Items(i).FindControl("hidAdjType"), HtmlInputHidden).Value.Trim
                         drFinal("ADJQTY") = CType(.Items(i).FindControl("txtAdjQty"), HtmlInputText).Value
-                        drFinal("TX_CODE") = CType(.Items(i).FindControl("hidtaxcode"), HtmlInputHidden).Value
+                        drFinal("TX_CODE") = CType(.Items(i).FindControl("cmbTax"), DropDownList).SelectedValue
                         drFinal("ITN_STRIP") = CType(.Items(i).FindControl("hidItnStrip"), HtmlInputHidden).Value
                         drFinal("ITN_PACK") = CType(.Items(i).FindControl("hidItnPack"), HtmlInputHidden).Value
                         drFinal("ADJVAL") = CType(.Items(i).FindControl("hidAdjVal"), HtmlInputHidden).Value
