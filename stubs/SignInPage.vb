@@ -24,7 +24,7 @@ Public Class StubSignInPage
             Return
         End If
         context.Response.ContentType = "text/html"
-        context.Response.Write("<!DOCTYPE html><html><head><title>Sign in (stand-in)</title></head><body>" &
+        context.Response.Write("<!DOCTYPE html><html><head><title>Sign in (stand-in)</title><link rel=""icon"" href=""data:,"" /></head><body>" &
             "<h3>Sign in (stand-in: no password is checked)</h3><form method=""post"" action=""?ReturnUrl=" & HttpUtility.UrlEncode(returnUrl) & """>" &
             "<p>User <input name=""UserCode"" value=""ADMIN"" /></p><p>Hospital <input name=""HoCode"" value=""H01"" /></p>" &
             "<p>Store <input name=""StoreCounter"" value=""S01"" /></p><p><input type=""submit"" value=""Sign in"" /></p></form></body></html>")

@@ -57,6 +57,11 @@ Namespace Cylaza.Mediware.CAS.Core
             Return GetTable(MedicineSelect & "AND I.IT_CODE = @item", "@store", storeCode, "@item", itemCode)
         End Function
 
+        ''' <summary>The store's items whose names hold the text typed, with their categories.</summary>
+        Public Function GetMedicineByName(ByVal name As String, ByVal storeCode As Object) As DataTable
+            Return GetTable(MedicineSelect & "AND I.ITC_DESC LIKE CONCAT('%', @name, '%') ORDER BY I.ITC_DESC LIMIT 20", "@store", storeCode, "@name", name)
+        End Function
+
         ''' <summary>The item's batches in stock in the store (batchNo, where given, picks one batch number).</summary>
         Public Function GetBatches(ByVal storeCode As Object, ByVal itemCode As String, ByVal batchNo As String) As DataTable
             Return GetTable(BatchSelect & "AND S.ITN_QTY > 0 AND (@batch = '' OR S.ITC_BATCHNO = @batch) ORDER BY S.ITD_EXPDATE, S.ITC_DOCNO, S.ITC_SLNO",
