@@ -51,7 +51,7 @@ start_database() {
 start_site() {
     local port=$1
     mkdir -p "$RUN/nginx"
-    sed -e "s#@RUN@#$RUN#g" -e "s#@SITE@#$SITE#g" -e "s#@PORT@#$port#g" -e "s#@FCGI_PORT@#$FCGI_PORT#g" \
+    sed -e "s#@USER@#$(id -un) $(id -gn)#g" -e "s#@RUN@#$RUN#g" -e "s#@SITE@#$SITE#g" -e "s#@PORT@#$port#g" -e "s#@FCGI_PORT@#$FCGI_PORT#g" \
         "$ROOT/src/Host/nginx.conf" > "$RUN/nginx/nginx.conf"
     fastcgi-mono-server4 /applications=/:"$SITE" /socket=tcp:127.0.0.1:$FCGI_PORT /printlog=false >"$RUN/fastcgi.log" 2>&1 &
     echo $! > "$RUN/fastcgi.pid"
