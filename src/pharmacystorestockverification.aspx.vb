@@ -468,6 +468,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
             End If
         Catch ex As Exception
             _genfun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genfun.RunScript(Me, "ShowError('Warning','Error on Saving')", False)
         End Try
     End Sub
 
@@ -786,7 +787,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     If CType(.Items(i).FindControl("hidType"), HtmlInputHidden).Value = "O" Then
 
 
-                        drFinal("ITC_BATCHNO") = CType(RptItemDetails.Items(i).FindControl("lblbatchNo"), HtmlGenericControl).InnerText.Trim
+                        drFinal("ITC_BATCHNO") = CType(RptItemDetails.Items(i).FindControl("hidbatchNo"), HtmlInputHidden).Value.Trim
                         Dim dtExpDate As Date
                         _genfun.ConvertToDate(CType(.Items(i).FindControl("hidexpdate"), HtmlInputHidden).Value, dtExpDate, "dd/MM/yyyy")
                         drFinal("ITD_EXPDATE") = dtExpDate
@@ -853,7 +854,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                         dtNew.Rows.Add(drFinal)
 
                     Else
-                        drFinal("ITC_BATCHNO") = CType(RptItemDetails.Items(i).FindControl("lblbatchNo"), HtmlGenericControl).InnerText.Trim
+                        drFinal("ITC_BATCHNO") = CType(RptItemDetails.Items(i).FindControl("hidbatchNo"), HtmlInputHidden).Value.Trim
 
                         Dim dtExpDate As Date
                         _genfun.ConvertToDate(CType(.Items(i).FindControl("hidexpdate"), HtmlInputHidden).Value, dtExpDate, "dd/MM/yyyy")
@@ -892,8 +893,8 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
 
             Dim view As New DataView(dt)
             Dim dtDinstinct As DataTable = view.ToTable(True)
-            For Each row As DataRow In dt.Rows
-                dtNew.ImportRow(row)
+            For Each row As DataRow In dtDinstinct.Rows
+                If dtNew.Select("[ITC_DOCNO]='" & row("ITC_DOCNO") & "' AND [ITC_DOCTYPE]='" & row("ITC_DOCTYPE") & "' AND [ITC_SLNO]='" & row("ITC_SLNO") & "'").Count = 0 Then dtNew.ImportRow(row)
 
             Next
             RptItemDetails.DataSource = dtNew

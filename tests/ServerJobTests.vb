@@ -101,6 +101,17 @@ Public Class ServerJobTests
         Dim rows = client.Rows()
         Assert.Equal({"BA", "BB", "BN"}, rows.Select(Function(r) r("hidbatchNo")))
         Assert.Equal({"N", "NS", "10.500", "D2"}, {rows(2)("hidType"), rows(2)("hidFrom"), rows(2)("txtMrpRate"), rows(2)("hiddocno")})
+
+        ' An item that keeps no batch shows none, yet each row keeps its batch through a second draw.
+        Db.Item("J8B", "Test Item J8B", "SUR")
+        Db.Batch("J8", "J8B", "D3", "001", "BS", 4)
+        Db.Batch("J8", "J8B", "D4", "001", "BT", 0)
+        Db.Batch("J8", "J8B", "D5", "001", "BU", 0)
+        client.PostBack("btnSearch", New Dictionary(Of String, String) From {{"hidItemCode", "J8B"}})
+        For Each ticked As Integer In {0, 1}
+            client.PostBack("btnDrawTable", New Dictionary(Of String, String) From {{client.Rows("RptNilStock")(ticked)("prefix") & "chkSelect", "on"}})
+        Next
+        Assert.Equal({"BS", "BT", "BU"}, client.Rows().Select(Function(r) r("hidbatchNo")))
     End Sub
 
     <Fact>
