@@ -156,10 +156,10 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                 Dim ddlMRPType As New DropDownList
                 ddlMRPType = CType(e.Item.FindControl("cmbMrpType"), DropDownList)
 
-                Dim tdBathNo As New HtmlGenericControl
-                tdBathNo = CType(e.Item.FindControl("lblbatchNo"), HtmlGenericControl)
-                Dim txtBathNo As New HtmlInputText
-                txtBathNo = CType(e.Item.FindControl("txtBatchNo"), HtmlInputText)
+                Dim tdBatchNo As New HtmlGenericControl
+                tdBatchNo = CType(e.Item.FindControl("lblbatchNo"), HtmlGenericControl)
+                Dim txtBatchNo As New HtmlInputText
+                txtBatchNo = CType(e.Item.FindControl("txtBatchNo"), HtmlInputText)
                 Dim tdExpDate As New HtmlGenericControl
                 tdExpDate = CType(e.Item.FindControl("lblExpDate"), HtmlGenericControl)
                 Dim txtExpDate As New HtmlInputText
@@ -242,8 +242,8 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     ddlPurchaseType.SelectedValue = CType(e.Item.FindControl("hidpurtype"), HtmlInputHidden).Value
                     ddlMRPType.SelectedValue = CType(e.Item.FindControl("hidmrptype"), HtmlInputHidden).Value
                     If fromtype = "DF" Then
-                        tdBathNo.Style.Add("display", "none")
-                        txtBathNo.Style.Remove("display")
+                        tdBatchNo.Style.Add("display", "none")
+                        txtBatchNo.Style.Remove("display")
                         tdExpDate.Style.Add("display", "none")
                         txtExpDate.Style.Remove("display")
                         tdPurRate.Style.Add("display", "none")
@@ -254,7 +254,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                         txtOMrpRate.Style.Remove("display")
                         tdTax.Style.Add("display", "none")
                         ddlTax.Style.Remove("display")
-                        For Each shown In {txtBathNo.Style, txtExpDate.Style, txtPurRate.Style, txtMrpRate.Style, txtOMrpRate.Style, ddlTax.Style} : shown.Value = shown.Value : Next ' Mono's Style.Remove keeps the old style attribute until the style is written anew
+                        For Each shown In {txtBatchNo.Style, txtExpDate.Style, txtPurRate.Style, txtMrpRate.Style, txtOMrpRate.Style, ddlTax.Style} : shown.Value = shown.Value : Next ' Mono's Style.Remove keeps the old style attribute until the style is written anew
                         Dim dtTax As DataTable = New PharmacyStoreBLL().GetTax("")
                         ddlTax.DataSource = dtTax
                         ddlTax.DataTextField = "txc_alias"
@@ -892,8 +892,8 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
             End With
 
             Dim view As New DataView(dt)
-            Dim dtDinstinct As DataTable = view.ToTable(True)
-            For Each row As DataRow In dtDinstinct.Rows
+            Dim dtDistinct As DataTable = view.ToTable(True)
+            For Each row As DataRow In dtDistinct.Rows
                 If dtNew.Select("[ITC_DOCNO]='" & row("ITC_DOCNO") & "' AND [ITC_DOCTYPE]='" & row("ITC_DOCTYPE") & "' AND [ITC_SLNO]='" & row("ITC_SLNO") & "'").Count = 0 Then dtNew.ImportRow(row)
 
             Next
