@@ -71,8 +71,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     End If
                 End If
             End If
-            Dim hospitalBAL As New PharmacyStoreBLL
-            Dim dtSettingHospital As DataTable = hospitalBAL.GetInventorySettingsForHospital()
+            Dim dtSettingHospital As DataTable = objBLL.GetInventorySettingsForHospital()
             InveDecimal = CInt(dtSettingHospital.Rows(0)("HON_INVENTORYDECIMAL"))
             Dim dtSettings As DataTable = objBLL.GetStoreParams(Session("StoreCounter"))
             If dtSettings.Rows.Count > 0 Then
@@ -84,8 +83,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     If Request("Id") = "view" Then
                         txtItemName.Disabled = True
                         itCode = Request("It_Code")
-                        Dim dt As New DataTable
-                        dt = objBLL.GetMedicineByItemCode(itCode, Session("StoreCounter"))
+                        Dim dt As DataTable = objBLL.GetMedicineByItemCode(itCode, Session("StoreCounter"))
                         If dt.Rows.Count > 0 Then
                             hidBatchRequired.Value = dt.Rows(0)("MCC_BATCHRQD")
                             _genfun.RunScript(Me, "SelectMedicineByItem('" & dt.Rows(0)("ITC_DESC").ToString.Replace("'", "\'") & "','" & Server.UrlEncode(dt.Rows(0)("IT_CODE")) & "', '" & dt.Rows(0)("ITC_ALIAS") & "', '" & dt.Rows(0)("MCC_ALIAS") & "','" & dt.Rows(0)("MC_CODE") & "','" & dt.Rows(0)("MCC_BATCHRQD") & "');", True)
@@ -141,8 +139,7 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                 Dim taxcode As String = CType(e.Item.FindControl("hidtaxcode"), HtmlInputHidden).Value
                 Dim fromtype As String = CType(e.Item.FindControl("hidFrom"), HtmlInputHidden).Value
                 Dim dtSupplier As DataTable = New PharmacyStoreBLL().GetSupplier(Session("StoreCounter"), "", "")
-                Dim ddlSupplier As New DropDownList
-                ddlSupplier = CType(e.Item.FindControl("cmbSupplier"), DropDownList)
+                Dim ddlSupplier As DropDownList = CType(e.Item.FindControl("cmbSupplier"), DropDownList)
                 If IsNothing(ddlSupplier) = False Then
                     ddlSupplier.DataSource = dtSupplier
                     ddlSupplier.DataTextField = "SUC_NAME"
@@ -151,42 +148,24 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     ddlSupplier.Enabled = False
                 End If
 
-                Dim ddlPurchaseType As New DropDownList
-                ddlPurchaseType = CType(e.Item.FindControl("cmbPurType"), DropDownList)
-                Dim ddlMRPType As New DropDownList
-                ddlMRPType = CType(e.Item.FindControl("cmbMrpType"), DropDownList)
+                Dim ddlPurchaseType As DropDownList = CType(e.Item.FindControl("cmbPurType"), DropDownList)
+                Dim ddlMRPType As DropDownList = CType(e.Item.FindControl("cmbMrpType"), DropDownList)
 
-                Dim tdBatchNo As New HtmlGenericControl
-                tdBatchNo = CType(e.Item.FindControl("lblbatchNo"), HtmlGenericControl)
-                Dim txtBatchNo As New HtmlInputText
-                txtBatchNo = CType(e.Item.FindControl("txtBatchNo"), HtmlInputText)
-                Dim tdExpDate As New HtmlGenericControl
-                tdExpDate = CType(e.Item.FindControl("lblExpDate"), HtmlGenericControl)
-                Dim txtExpDate As New HtmlInputText
-                txtExpDate = CType(e.Item.FindControl("txtExpDate"), HtmlInputText)
-                Dim tdPurRate As New HtmlGenericControl()
-                tdPurRate = CType(e.Item.FindControl("lblPurRate"), HtmlGenericControl)
-                Dim txtPurRate As New HtmlInputText
-                txtPurRate = CType(e.Item.FindControl("txtPurRate"), HtmlInputText)
-                Dim tdMRPRate As New HtmlGenericControl()
-                tdMRPRate = CType(e.Item.FindControl("lblMrpRate"), HtmlGenericControl)
-                Dim txtMrpRate As New HtmlInputText
-                txtMrpRate = CType(e.Item.FindControl("txtMrpRate"), HtmlInputText)
-                Dim tdOMrpRate As New HtmlGenericControl()
-                tdOMrpRate = CType(e.Item.FindControl("lblOrgMrp"), HtmlGenericControl)
-                Dim txtOMrpRate As New HtmlInputText
-                txtOMrpRate = CType(e.Item.FindControl("txtOrigMrp"), HtmlInputText)
-                Dim tdqty As New HtmlGenericControl
-                tdqty = CType(e.Item.FindControl("lblQoh"), HtmlGenericControl)
-                Dim tdTax As New HtmlGenericControl
-                tdTax = CType(e.Item.FindControl("lblTax"), HtmlGenericControl)
-                Dim ddlTax As New DropDownList
-                ddlTax = CType(e.Item.FindControl("cmbTax"), DropDownList)
-                Dim trItemRow As New HtmlTableRow
-                trItemRow = CType(e.Item.FindControl("trData"), HtmlTableRow)
+                Dim tdBatchNo As HtmlGenericControl = CType(e.Item.FindControl("lblbatchNo"), HtmlGenericControl)
+                Dim txtBatchNo As HtmlInputText = CType(e.Item.FindControl("txtBatchNo"), HtmlInputText)
+                Dim tdExpDate As HtmlGenericControl = CType(e.Item.FindControl("lblExpDate"), HtmlGenericControl)
+                Dim txtExpDate As HtmlInputText = CType(e.Item.FindControl("txtExpDate"), HtmlInputText)
+                Dim tdPurRate As HtmlGenericControl = CType(e.Item.FindControl("lblPurRate"), HtmlGenericControl)
+                Dim txtPurRate As HtmlInputText = CType(e.Item.FindControl("txtPurRate"), HtmlInputText)
+                Dim tdMRPRate As HtmlGenericControl = CType(e.Item.FindControl("lblMrpRate"), HtmlGenericControl)
+                Dim txtMrpRate As HtmlInputText = CType(e.Item.FindControl("txtMrpRate"), HtmlInputText)
+                Dim tdOMrpRate As HtmlGenericControl = CType(e.Item.FindControl("lblOrgMrp"), HtmlGenericControl)
+                Dim txtOMrpRate As HtmlInputText = CType(e.Item.FindControl("txtOrigMrp"), HtmlInputText)
+                Dim tdTax As HtmlGenericControl = CType(e.Item.FindControl("lblTax"), HtmlGenericControl)
+                Dim ddlTax As DropDownList = CType(e.Item.FindControl("cmbTax"), DropDownList)
+                Dim trItemRow As HtmlTableRow = CType(e.Item.FindControl("trData"), HtmlTableRow)
 
-                Dim imgstatus As New HtmlImage
-                imgstatus = CType(e.Item.FindControl("imgverified"), HtmlImage)
+                Dim imgstatus As HtmlImage = CType(e.Item.FindControl("imgverified"), HtmlImage)
                 If type = "O" Then
                     Dim suCode As String = CType(e.Item.FindControl("hidsucode"), HtmlInputHidden).Value
                     Dim purType As String = CType(e.Item.FindControl("hidpurtype"), HtmlInputHidden).Value
@@ -202,8 +181,8 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
 
                     Dim dtFromDate As DateTime = DateTime.Now.Date.AddDays(-txtAdjDays.Value.Trim)
                     Dim dtToDate As DateTime = DateTime.Now.Date
-                    Dim sFromDate As String = New GenFunction().GetDateString(dtFromDate, "dd/MM/yyyy")
-                    Dim sToDate As String = New GenFunction().GetDateString(dtToDate, "dd/MM/yyyy")
+                    Dim sFromDate As String = _genfun.GetDateString(dtFromDate, "dd/MM/yyyy")
+                    Dim sToDate As String = _genfun.GetDateString(dtToDate, "dd/MM/yyyy")
 
                     Dim itemCode As String = CType(e.Item.FindControl("hidItem"), HtmlInputHidden).Value
                     Dim docNo As String = CType(e.Item.FindControl("hiddocno"), HtmlInputHidden).Value
@@ -734,8 +713,6 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                     If CType(.Items(i).FindControl("chkSelect"), HtmlInputCheckBox).Checked Then
                         dr = dt.NewRow
 
-                        Dim BATCHNO As String = CType(.Items(i).FindControl("hidBatchNo"), HtmlInputHidden).Value
-
                         dr("ITC_BATCHNO") = CType(.Items(i).FindControl("hidBatchNo"), HtmlInputHidden).Value
 
                         Dim dtExpDate As Date
@@ -775,7 +752,6 @@ Public Class PharmacyStore_PharmacyStoreStockVerification
                 Next
             End With
 
-            dtNew = New DataTable
             dtNew = CType(ViewState("ItemData"), DataTable).Clone()
             dtNew.Columns("ITC_DESC").AllowDBNull = True
 
